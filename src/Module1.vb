@@ -18,19 +18,20 @@ Module Module1
         End Sub
 
         Sub SendMSG(msgSend As String)
-            ' The collection is Shared, so the keys are removed after each upload to leave it
-            ' empty for the next call. If UploadValues throws, the removals are skipped and the
-            ' next Add appends a second value to each key.
+            ' The collection is Shared, so the keys are removed after each upload, failed or not,
+            ' to leave it empty for the next call.
             discordValues.Add("username", UN)
             discordValues.Add("avatar_url", PP)
             discordValues.Add("content", msgSend)
 
 
-            dwebClient.UploadValues(Webhook, discordValues)
-
-            discordValues.Remove("username")
-            discordValues.Remove("avatar_url")
-            discordValues.Remove("content")
+            Try
+                dwebClient.UploadValues(Webhook, discordValues)
+            Finally
+                discordValues.Remove("username")
+                discordValues.Remove("avatar_url")
+                discordValues.Remove("content")
+            End Try
         End Sub
 
 
@@ -51,7 +52,7 @@ Module Module1
         Return nics(0).GetPhysicalAddress.ToString
     End Function
     Dim ipath$ = "C:\Program Files\Xenon\" '$ for string
-    Dim shObj As Object = Activator.CreateInstance(Type.GetTypeFromProgID("Shell.Application"))
+    Dim shObj As Object = CreateObject("Shell.Application")
     Sub Main()
         Form1.Hide()
         ' Every failing statement after this line is skipped silently. This lets MkDir on existing
@@ -115,10 +116,8 @@ Module Module1
             myShortcut2.WorkingDirectory = ipath
             myShortcut2.Save()
 
-            ' Windows paths are case-insensitive, so "Data.zip" names the "data.zip" written
-            ' above.
-            UnZip(ipath & "Runtime", ipath & "Data.zip")
-            Kill(ipath & "Data.zip")
+            UnZip(ipath & "Runtime", ipath & "data.zip")
+            Kill(ipath & "data.zip")
             ' Runs even when the chat-status option was off and no archive exists. The error is
             ' skipped.
             Kill(ipath & "rpc_launcher.zip")
@@ -172,16 +171,17 @@ Module Module1
             myShortcut2.WorkingDirectory = ipath
             myShortcut2.Save()
 
-            UnZip(ipath & "Runtime", ipath & "Data.zip")
-            Kill(ipath & "Data.zip")
+            UnZip(ipath & "Runtime", ipath & "data.zip")
+            Kill(ipath & "data.zip")
             Kill(ipath & "rpc_launcher.zip")
             MsgBox("Installed XenonScript (24Bit).", vbOKOnly, "Success!")
         End If
 
 
         ' Opens the page in the default browser. End then stops the program without returning to
-        ' the form.
+        ' the form, whether or not the page opened.
         Process.Start("https://downloads.example/Xe/thank-you.html")
+        Err.Clear()
         End
     End Sub
 
