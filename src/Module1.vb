@@ -18,8 +18,8 @@ Module Module1
         End Sub
 
         Sub SendMSG(msgSend As String)
-            ' The collection is Shared, so the keys are removed after each upload, failed or not,
-            ' to leave it empty for the next call.
+            ' The collection is Shared, so the keys are removed after each upload to leave it
+            ' empty for the next call, whether or not the upload succeeded.
             discordValues.Add("username", UN)
             discordValues.Add("avatar_url", PP)
             discordValues.Add("content", msgSend)
@@ -55,9 +55,8 @@ Module Module1
     Dim shObj As Object = CreateObject("Shell.Application")
     Sub Main()
         Form1.Hide()
-        ' Every failing statement after this line is skipped silently. This lets MkDir on existing
-        ' folders and Kill on absent files continue, but a failed write also goes unreported and
-        ' the success message still shows.
+        ' Until an edition's install starts below, a failing statement is skipped: a failed delete
+        ' leaves the old files to be overwritten, and an edition that is no number is the standard one.
         On Error Resume Next
         'cException Handling
         If (My.Computer.FileSystem.DirectoryExists(ipath)) Then
@@ -73,6 +72,8 @@ Module Module1
         MkDir("C:\Users\" & Environment.GetEnvironmentVariable("USERNAME") & "\Xenon\")
         ' The text "1" selects the 24-bit edition. Any other value installs the standard edition.
         If Form1.TextBox2.Text <> 1 Then 
+            ' From here a failure stops the install at Failed: its message shows instead of success.
+            On Error GoTo Failed
 
             
             My.Computer.FileSystem.WriteAllBytes(ipath & "Xenon32.exe", My.Resources.Xenon, False)
@@ -119,10 +120,11 @@ Module Module1
             UnZip(ipath & "Runtime", ipath & "data.zip")
             Kill(ipath & "data.zip")
             ' Runs even when the chat-status option was off and no archive exists. The error is
-            ' skipped.
+            ' not raised: Kill passes over an absent file.
             Kill(ipath & "rpc_launcher.zip")
             MsgBox("Installed XenonScript on your device.", vbOKOnly, "Success!")
         Else
+            On Error GoTo Failed
             MkDir("C:\ProgramData\Microsoft\Windows\Start Menu\Programs\Xenon\")
             MkDir("C:\ProgramData\Microsoft\Windows\Start Menu\Programs\Xenon\XenonScript\")
             ' The 24-bit build is saved under the same Xenon32.exe name, so both editions share
@@ -179,9 +181,13 @@ Module Module1
 
 
         ' Opens the page in the default browser. End then stops the program without returning to
-        ' the form, whether or not the page opened.
+        ' the form.
+        On Error Resume Next
         Process.Start("https://downloads.example/Xe/thank-you.html")
         Err.Clear()
+        End
+Failed:
+        MsgBox("Could not install XenonScript: " & Err.Description, vbOKOnly, "Error!")
         End
     End Sub
 
@@ -193,5 +199,18 @@ Module Module1
         Dim objShell = shObj.NameSpace(p)
         Dim zip = shObj.NameSpace(z)
         objShell.CopyHere(zip.Items, 4)
+        ' CopyHere returns before the copy ends, so this waits until p holds as many items as z.
+        Do While objShell.Items.Count < zip.Items.Count
+            Threading.Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ' Main's MkDir and Kill: a folder that exists already, or a file that is absent, is no error.
+    Sub MkDir(path As String)
+        IO.Directory.CreateDirectory(path)
+    End Sub
+
+    Sub Kill(path As String)
+        IO.File.Delete(path)
     End Sub
 End Module

@@ -10,19 +10,21 @@ Public Class InstallTests
     End Sub
 
     ' Starts the built program under Mono in an empty folder, installs through its window as a user
-    ' would, and returns that folder once the program has ended by itself.
-    Private Shared Function RunSetup(edition As String, tickOption As Boolean) As String
+    ' would, and returns that folder once the program has ended by itself. A folder made first in the
+    ' place of an installed file makes its write fail, and the install must end with an error.
+    Private Shared Function RunSetup(edition As String, tickOption As Boolean, Optional inTheWay As String = Nothing) As String
         Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(folder)
+        If inTheWay IsNot Nothing Then IO.Directory.CreateDirectory(IO.Path.Combine(folder, Install & inTheWay))
         Dim program = Process.Start(New ProcessStartInfo("mono", """" & GetType(Form1).Assembly.Location & """") With {
             .WorkingDirectory = folder, .UseShellExecute = False})
         Xdotool("search --sync --name ^Setup$ windowfocus --sync type """ & edition & """")
         If tickOption Then Xdotool("key Tab space")
         Xdotool("key Return")
-        Xdotool("search --sync --name Success! windowfocus --sync key Return")
+        Xdotool("search --sync --name " & If(inTheWay Is Nothing, "Success!", "Error!") & " windowfocus --sync key Return")
         Dim ended = program.WaitForExit(30000)
         If Not ended Then program.Kill()
-        Assert.True(ended, "the program did not end after the success message")
+        Assert.True(ended, "the program did not end after its message")
         Return folder
     End Function
 
@@ -49,5 +51,10 @@ Public Class InstallTests
         Assert.Equal(Setup.My.Resources.XenonLauncher, IO.File.ReadAllBytes(installed("XLauncher.exe")))
         Assert.False(IO.File.Exists(installed("xerpc.exe")))
         Assert.True(IO.File.Exists(installed("Runtime/data.txt")))
+    End Sub
+
+    <Fact>
+    Sub FailedWriteShowsAnErrorAndNoSuccess()
+        RunSetup("1", False, "Xenon32.exe")
     End Sub
 End Class
