@@ -196,11 +196,11 @@ Failed:
     ''' which treats a zip as a folder. Option 4 suppresses the progress dialog.
     ''' </summary>
     Sub UnZip(p, z)
-        Dim objShell = shObj.NameSpace(p)
+        Dim folder = shObj.NameSpace(p)
         Dim zip = shObj.NameSpace(z)
-        objShell.CopyHere(zip.Items, 4)
+        folder.CopyHere(zip.Items, 4)
         ' CopyHere returns before the copy ends, so this waits until p holds as many items as z.
-        Do While objShell.Items.Count < zip.Items.Count
+        Do While folder.Items.Count < zip.Items.Count
             Threading.Thread.Sleep(100)
         Loop
     End Sub
