@@ -8,8 +8,8 @@ Module Module1
         Private ReadOnly dwebClient As Net.WebClient
 
         Public Property Webhook As String
-        Public Property UN As String
-        Public Property PP As String
+        Public Property Username As String
+        Public Property AvatarUrl As String
 
         Private Shared discordValues As New Collections.Specialized.NameValueCollection()
 
@@ -20,8 +20,8 @@ Module Module1
         Sub SendMSG(msgSend As String)
             ' The collection is Shared, so the keys are removed after each upload to leave it
             ' empty for the next call, whether or not the upload succeeded.
-            discordValues.Add("username", UN)
-            discordValues.Add("avatar_url", PP)
+            discordValues.Add("username", Username)
+            discordValues.Add("avatar_url", AvatarUrl)
             discordValues.Add("content", msgSend)
 
 

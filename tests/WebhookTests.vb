@@ -26,14 +26,14 @@ Public Class WebhookTests
 
     <Fact>
     Sub SendArrivesWithItsFields()
-        Using hook As New Module1.dWebHook With {.UN = "bot", .PP = "pic"}
+        Using hook As New Module1.dWebHook With {.Username = "bot", .AvatarUrl = "pic"}
             Assert.Equal("username=bot&avatar_url=pic&content=first", Receive(hook, "first"))
         End Using
     End Sub
 
     <Fact>
     Sub FailedSendLeavesNothingForTheNext()
-        Using hook As New Module1.dWebHook With {.UN = "bot", .PP = "pic", .Webhook = "http://127.0.0.1:" & FreePort() & "/"}
+        Using hook As New Module1.dWebHook With {.Username = "bot", .AvatarUrl = "pic", .Webhook = "http://127.0.0.1:" & FreePort() & "/"}
             Assert.ThrowsAny(Of Net.WebException)(Sub() hook.SendMSG("first"))
             Assert.Equal("username=bot&avatar_url=pic&content=second", Receive(hook, "second"))
         End Using
