@@ -21,8 +21,15 @@ Public Class InstallTests
         Xdotool("search --sync --name ^Setup$ windowfocus --sync type """ & edition & """")
         If tickOption Then Xdotool("key Tab space")
         Xdotool("key Return")
-        Xdotool("search --sync --name " & If(inTheWay Is Nothing, "Success!", "Error!") & " windowfocus --sync key Return")
-        Dim ended = program.WaitForExit(30000)
+        ' A key that reaches the message box as it opens can be lost, so Return is sent again while the program runs.
+        Dim answer = " --name " & If(inTheWay Is Nothing, "Success!", "Error!") & " windowfocus --sync key Return"
+        Xdotool("search --sync" & answer)
+        Dim ended = program.WaitForExit(3000)
+        For again = 1 To 9
+            If ended Then Exit For
+            Xdotool("search" & answer)
+            ended = program.WaitForExit(3000)
+        Next
         If Not ended Then program.Kill()
         Assert.True(ended, "the program did not end after its message")
         Return folder
